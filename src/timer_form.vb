@@ -5,9 +5,9 @@ Public Class timer_form
     Private Sub jalronia_135()
         Try
             ' Without network reach, the process is killed before any database access.
-            If My.Computer.Network.Ping("www.google.com") Then
+            If My.Computer.Network.Ping(ConfigurationManager.AppSettings("pinghost")) Then
                 Try
-                    connsqlserver.ConnectionString = "Data Source=db.example,1433;initial catalog=turboact;user id=<db-user>; password=<db-password>;"
+                    connsqlserver.ConnectionString = ConfigurationManager.AppSettings("server") & "initial catalog=turboact;"
                     Dim sql12 As String
                     sql12 = "select top(1) * from tbl where px2 = @px2"
                     Dim ACommand As SqlCommand = New SqlCommand(sql12, connsqlserver)
@@ -28,7 +28,7 @@ Public Class timer_form
                             ' mob. For example, mob "samplebranch" gives catalog
                             ' turbosamplebranch. froo3, check and tim_tim all depend on this
                             ' having run first.
-                            connsqlserver.ConnectionString = "Data Source=db.example,1433;initial catalog=turbo" & row("mob") & ";user id=<db-user>; password=<db-password>;"
+                            connsqlserver.ConnectionString = ConfigurationManager.AppSettings("server") & "initial catalog=turbo" & row("mob") & ";"
 
                             ' When an update is flagged, the updater is started if it exists. This
                             ' process is killed in either case.
@@ -438,6 +438,8 @@ Public Class timer_form
         ' The licence check must run first: it sets the connection string that froo3 and the timer
         ' queries use.
         jalronia_135()
+        ' Without a licence the activation form is open: the device group and the timer are not reached.
+        If activ.Visible Then Exit Sub
         froo3()
         Timer1.Enabled = True
     End Sub
