@@ -249,6 +249,12 @@ Public Class timer_form
             AddHandler BTN_X.Click, AddressOf Me.onbutton_click_x
 
         Next
+        ' A panel whose request is no longer listed (confirmed or deleted on another device) is removed.
+        For j = FlowLayoutPanel1.Controls.Count - 1 To 0 Step -1
+            If datableY.Select("hall_id = " & FlowLayoutPanel1.Controls(j).Name.Replace("pnl", "")).Length = 0 Then
+                FlowLayoutPanel1.Controls(j).Dispose()
+            End If
+        Next
 
     End Sub
     Private Sub onbutton_click_cstmr(ByVal sender As Object, ByVal e As System.EventArgs)
@@ -298,11 +304,14 @@ Public Class timer_form
                     adapter1.SelectCommand.Parameters.AddWithValue("@id", LabelCstmr.Name.Replace("cstmr", ""))
                     Dim datable1 As New DataTable
                     adapter1.Fill(datable1)
-                    Dim row2 As DataRow = datable1.Rows(0)
-                    row2("hall_cstmr") = row1.Item("cstmr_nam")
-                    row2("hall_cid") = row1.Item("cstmr_id")
-                    Dim reader11 As SqlCommandBuilder = New SqlCommandBuilder(adapter1)
-                    adapter1.Update(datable1)
+                    ' A request deleted on another device keeps nothing to write the customer to.
+                    If datable1.Rows.Count <> 0 Then
+                        Dim row2 As DataRow = datable1.Rows(0)
+                        row2("hall_cstmr") = row1.Item("cstmr_nam")
+                        row2("hall_cid") = row1.Item("cstmr_id")
+                        Dim reader11 As SqlCommandBuilder = New SqlCommandBuilder(adapter1)
+                        adapter1.Update(datable1)
+                    End If
                     LabelCstmr.Cursor = Cursors.Default
 
                 End If
@@ -365,6 +374,11 @@ Public Class timer_form
         Dim datAdapterX As SqlDataAdapter = New SqlDataAdapter(ACommandX)
         Dim datatableX As DataTable = New DataTable
         datAdapterX.Fill(datatableX)
+        ' The request was deleted on another device: nothing is saved and the list is just rebuilt.
+        If datatableX.Rows.Count = 0 Then
+            FlowLayoutPanel1.Controls.Clear()
+            Exit Sub
+        End If
 
         Dim rowX As DataRow = datatableX.Rows(0)
         ' hall_chk = 0 means the request has no number yet. The next number comes from this
@@ -405,8 +419,8 @@ Public Class timer_form
         End If
         Dim rneder11X As SqlCommandBuilder = New SqlCommandBuilder(datAdapterX)
         datAdapterX.Update(datatableX)
-        ' Clearing the list makes the next tick rebuild it from the database, because tim_tim only
-        ' adds panels that are missing.
+        ' Clearing the list makes the next tick rebuild it from the database, because tim_tim adds
+        ' the panels that are missing.
         FlowLayoutPanel1.Controls.Clear()
 
     End Sub

@@ -111,6 +111,11 @@ Public Class JobTests
             Assert.Same(panel, Find(form, "pnl" & named))
             Assert.Equal("no sugar", Find(form, "notes" & named).Text)
             Assert.Equal(4, form.FlowLayoutPanel1.Controls.Count)
+
+            ' A request deleted on another device leaves the list at the next tick.
+            Sql(Branch, "delete from hall_tbl where hall_id = @p0", unknown)
+            Tick(form)
+            Assert.Equal({"pnl" & named, "pnl" & known, "pnl" & flagged}, form.FlowLayoutPanel1.Controls.Cast(Of Control).Select(Function(c) c.Name))
         End Using
     End Sub
 
@@ -126,6 +131,15 @@ Public Class JobTests
             Dim request = Sql(Branch, "select hall_cstmr, hall_cid from hall_tbl where hall_id = @p0", id).Rows(0)
             Assert.Equal({"Hany", customer("cstmr_id")}, {request(0), request(1)})
             Assert.Equal("Hany", label.Text)
+
+            ' A request deleted on another device before its ADD is clicked: the customer is still registered.
+            Dim id2 = Harness.Request("14", "hall", "", "01044444444")
+            Tick(form)
+            Dim gone = Find(form, "cstmr" & id2)
+            Sql(Branch, "delete from hall_tbl")
+            Answer = "Nour"
+            Run(form, "onbutton_click_cstmr", gone, EventArgs.Empty)
+            Assert.Equal(2, Sql(Branch, "select * from cstmr_tbl").Rows.Count)
         End Using
     End Sub
 
@@ -150,6 +164,7 @@ Public Class JobTests
     Public Sub Job8_ConfirmRequest_NumbersFromTheGroupCounter_OrClearsTheFlag()
         Dim waiting = Request("11", "hall", "Ali", "01011111111")
         Dim flagged = Request("14", "hall", "Omar", "01055555555", flagged:=True, number:=3, status:="confirmed")
+        Dim gone = Request("12", "takeaway", "Mona", "01022222222")
         Using form = Behind()
             Run(form, "onbutton_click_second", Find(form, "btn" & waiting, "CONFIRM"), EventArgs.Empty)
             Dim row = Sql(Branch, "select hall_chk, hall_fr3_nam, hall_shift, hall_usr, status from hall_tbl where hall_id = @p0", waiting).Rows(0)
@@ -160,6 +175,13 @@ Public Class JobTests
             Tick(form)
             Run(form, "onbutton_click_second", Find(form, "btn" & flagged, "CONFIRM"), EventArgs.Empty)
             Assert.Equal({False, 3}, Sql(Branch, "select hall_stat, hall_chk from hall_tbl where hall_id = @p0", flagged).Rows(0).ItemArray)
+
+            ' CONFIRM on a request deleted on another device saves nothing and rebuilds the list.
+            Tick(form)
+            Sql(Branch, "delete from hall_tbl where hall_id = @p0", gone)
+            Run(form, "onbutton_click_second", Find(form, "btn" & gone, "CONFIRM"), EventArgs.Empty)
+            Assert.Equal(0, form.FlowLayoutPanel1.Controls.Count)
+            Assert.Equal({8, 20}, Sql(Branch, "select chk_no from chk_tbl order by chk_fr3").Rows.Cast(Of DataRow).Select(Function(r) r(0)))
         End Using
     End Sub
 
