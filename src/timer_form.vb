@@ -245,7 +245,7 @@ Public Class timer_form
                     TextBoxNo.Text = rowy.Item("hall_notes")
                 End If
             End If
-            AddHandler BTN_ADD.Click, AddressOf Me.onbutton_click_second
+            AddHandler BTN_ADD.Click, AddressOf Me.onbutton_click_confirm
             AddHandler BTN_X.Click, AddressOf Me.onbutton_click_x
 
         Next
@@ -361,16 +361,13 @@ Public Class timer_form
 
         End If
     End Sub
-    Private Sub onbutton_click_second(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub onbutton_click_confirm(ByVal sender As Object, ByVal e As System.EventArgs)
 
-        Dim tableLayoutPanel As New Guna.UI2.WinForms.Guna2Button()
-        tableLayoutPanel = DirectCast(sender, Guna.UI2.WinForms.Guna2Button)
-        Dim Panel_pnl As New Panel()
-        Panel_pnl.Name = "pnl" & tableLayoutPanel.Name.Replace("btn", "")
+        Dim button As Guna.UI2.WinForms.Guna2Button = DirectCast(sender, Guna.UI2.WinForms.Guna2Button)
         Dim sql_X As String
         sql_X = "select top(1) * from hall_tbl where  hall_id = @id"
         Dim ACommandX As SqlCommand = New SqlCommand(sql_X, connsqlserver)
-        ACommandX.Parameters.AddWithValue("@id", tableLayoutPanel.Name.Replace("btn", ""))
+        ACommandX.Parameters.AddWithValue("@id", button.Name.Replace("btn", ""))
         Dim datAdapterX As SqlDataAdapter = New SqlDataAdapter(ACommandX)
         Dim datatableX As DataTable = New DataTable
         datAdapterX.Fill(datatableX)
@@ -426,14 +423,11 @@ Public Class timer_form
     End Sub
     Private Sub onbutton_click_x(ByVal sender As Object, ByVal e As System.EventArgs)
 
-        Dim tableLayoutPanel As New Guna.UI2.WinForms.Guna2Button()
-        tableLayoutPanel = DirectCast(sender, Guna.UI2.WinForms.Guna2Button)
-        Dim Panel_pnl As New Panel()
-        Panel_pnl.Name = "pnl" & tableLayoutPanel.Name.Replace("btn", "")
+        Dim button As Guna.UI2.WinForms.Guna2Button = DirectCast(sender, Guna.UI2.WinForms.Guna2Button)
         Dim sql_X As String
         sql_X = "select top(1) * from hall_tbl where  hall_id = @id"
         Dim ACommandX As SqlCommand = New SqlCommand(sql_X, connsqlserver)
-        ACommandX.Parameters.AddWithValue("@id", tableLayoutPanel.Name.Replace("btn", ""))
+        ACommandX.Parameters.AddWithValue("@id", button.Name.Replace("btn", ""))
         Dim datAdapterX As SqlDataAdapter = New SqlDataAdapter(ACommandX)
         Dim datatableX As DataTable = New DataTable
         datAdapterX.Fill(datatableX)

@@ -166,20 +166,20 @@ Public Class JobTests
         Dim flagged = Request("14", "hall", "Omar", "01055555555", flagged:=True, number:=3, status:="confirmed")
         Dim gone = Request("12", "takeaway", "Mona", "01022222222")
         Using form = Behind()
-            Run(form, "onbutton_click_second", Find(form, "btn" & waiting, "CONFIRM"), EventArgs.Empty)
+            Run(form, "onbutton_click_confirm", Find(form, "btn" & waiting, "CONFIRM"), EventArgs.Empty)
             Dim row = Sql(Branch, "select hall_chk, hall_fr3_nam, hall_shift, hall_usr, status from hall_tbl where hall_id = @p0", waiting).Rows(0)
             Assert.Equal({8, "g1", "morning", "", "confirmed"}, row.ItemArray)
             Assert.Equal({8, 20}, Sql(Branch, "select chk_no from chk_tbl order by chk_fr3").Rows.Cast(Of DataRow).Select(Function(r) r(0)))
             Assert.Equal(0, form.FlowLayoutPanel1.Controls.Count)
 
             Tick(form)
-            Run(form, "onbutton_click_second", Find(form, "btn" & flagged, "CONFIRM"), EventArgs.Empty)
+            Run(form, "onbutton_click_confirm", Find(form, "btn" & flagged, "CONFIRM"), EventArgs.Empty)
             Assert.Equal({False, 3}, Sql(Branch, "select hall_stat, hall_chk from hall_tbl where hall_id = @p0", flagged).Rows(0).ItemArray)
 
             ' CONFIRM on a request deleted on another device saves nothing and rebuilds the list.
             Tick(form)
             Sql(Branch, "delete from hall_tbl where hall_id = @p0", gone)
-            Run(form, "onbutton_click_second", Find(form, "btn" & gone, "CONFIRM"), EventArgs.Empty)
+            Run(form, "onbutton_click_confirm", Find(form, "btn" & gone, "CONFIRM"), EventArgs.Empty)
             Assert.Equal(0, form.FlowLayoutPanel1.Controls.Count)
             Assert.Equal({8, 20}, Sql(Branch, "select chk_no from chk_tbl order by chk_fr3").Rows.Cast(Of DataRow).Select(Function(r) r(0)))
         End Using
