@@ -75,8 +75,7 @@ Public Class timer_form
         Dim adapterY As New SqlDataAdapter(("select top(1) * from hall_tbl  where hall_stat = 1 or hall_chk = 0 and  status ='request'  "), connsqlserver)
         Dim dsY As New DataSet
         adapterY.Fill(dsY)
-        Dim tb3 As New DataTable
-        tb3 = dsY.Tables(0)
+        Dim tb3 As DataTable = dsY.Tables(0)
         If tb3.Rows.Count <> 0 Then
             btn001.FillColor = Color.Red
             ' Keeps the form above other windows while requests are waiting.
@@ -174,7 +173,7 @@ Public Class timer_form
                     row("hall_cid") = rowc.Item("cstmr_id")
                     ' The command builder derives the UPDATE from "select *". It needs hall_tbl's
                     ' key in the result to locate the row.
-                    Dim reader11 As SqlCommandBuilder = New SqlCommandBuilder(adapter)
+                    Dim builder As SqlCommandBuilder = New SqlCommandBuilder(adapter)
                     adapter.Update(datable)
                 Else
                     LabelCstmr.Text = "ADD"
@@ -258,12 +257,10 @@ Public Class timer_form
 
     End Sub
     Private Sub onbutton_click_cstmr(ByVal sender As Object, ByVal e As System.EventArgs)
-        Dim LabelCstmr As New Label()
-        LabelCstmr = DirectCast(sender, Label)
+        Dim LabelCstmr As Label = DirectCast(sender, Label)
 
-        Dim LabelMob As New Label()
         ' The mobile label was created with the same hall_id, so swapping the prefix finds it.
-        LabelMob = DirectCast(FlowLayoutPanel1.Controls.Find(LabelCstmr.Name.Replace("cstmr", "mob"), True)(0), Label)
+        Dim LabelMob As Label = DirectCast(FlowLayoutPanel1.Controls.Find(LabelCstmr.Name.Replace("cstmr", "mob"), True)(0), Label)
 
         Dim mob As String = LabelMob.Text
 
@@ -287,7 +284,7 @@ Public Class timer_form
                 row("cstmr_rased") = 0
                 row("cstmr_typ") = "عميل"
                 datable.Rows.Add(row)
-                Dim reader As SqlCommandBuilder = New SqlCommandBuilder(adapter)
+                Dim builder As SqlCommandBuilder = New SqlCommandBuilder(adapter)
                 adapter.Update(datable)
 
                 'insert cstmr to hall tbl
@@ -309,7 +306,7 @@ Public Class timer_form
                         Dim row2 As DataRow = datable1.Rows(0)
                         row2("hall_cstmr") = row1.Item("cstmr_nam")
                         row2("hall_cid") = row1.Item("cstmr_id")
-                        Dim reader11 As SqlCommandBuilder = New SqlCommandBuilder(adapter1)
+                        Dim builder1 As SqlCommandBuilder = New SqlCommandBuilder(adapter1)
                         adapter1.Update(datable1)
                     End If
                     LabelCstmr.Cursor = Cursors.Default
@@ -397,7 +394,7 @@ Public Class timer_form
 
             rowy("chk_no") += 1
             hall_ksm = rowy.Item("chk_no")
-            Dim rneder11 As SqlCommandBuilder = New SqlCommandBuilder(adapt)
+            Dim builder As SqlCommandBuilder = New SqlCommandBuilder(adapt)
             adapt.Update(datatableY)
             rowX("hall_chk") = hall_ksm
 
@@ -414,7 +411,7 @@ Public Class timer_form
             FlowLayoutPanel1.Controls.Clear()
             Exit Sub
         End If
-        Dim rneder11X As SqlCommandBuilder = New SqlCommandBuilder(datAdapterX)
+        Dim builderX As SqlCommandBuilder = New SqlCommandBuilder(datAdapterX)
         datAdapterX.Update(datatableX)
         ' Clearing the list makes the next tick rebuild it from the database, because tim_tim adds
         ' the panels that are missing.
@@ -435,7 +432,7 @@ Public Class timer_form
             ' Delete only marks the row. Update below sends the DELETE.
             datatableX.Rows(0).Delete()
 
-            Dim rneder11X As SqlCommandBuilder = New SqlCommandBuilder(datAdapterX)
+            Dim builderX As SqlCommandBuilder = New SqlCommandBuilder(datAdapterX)
             datAdapterX.Update(datatableX)
         End If
         FlowLayoutPanel1.Controls.Clear()
@@ -476,9 +473,6 @@ Public Class timer_form
     End Sub
 
     Private Sub btn001_Click(sender As Object, e As EventArgs) Handles btn001.Click
-        Dim bb As New Guna.UI2.WinForms.Guna2Button()
-        bb = DirectCast(Me.Controls.Find("btn001", True)(0), Guna.UI2.WinForms.Guna2Button)
-
     End Sub
     Dim MoveForm As Boolean
     Dim MoveForm_MousePosition As Point
