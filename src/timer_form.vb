@@ -26,7 +26,7 @@ Public Class timer_form
                         Else
                             ' Switches every later query to the branch catalog named "turbo" plus
                             ' mob. For example, mob "samplebranch" gives catalog
-                            ' turbosamplebranch. froo3, check and tim_tim all depend on this
+                            ' turbosamplebranch. froo3, check and list_requests all depend on this
                             ' having run first.
                             connsqlserver.ConnectionString = ConfigurationManager.AppSettings("server") & "initial catalog=turbo" & row("mob") & ";"
 
@@ -91,10 +91,10 @@ Public Class timer_form
         ' The request list is only queried while it is expanded. The red/normal check runs on
         ' every tick.
         If FlowLayoutPanel1.Visible Then
-            tim_tim()
+            list_requests()
         End If
     End Sub
-    Public Sub tim_tim()
+    Public Sub list_requests()
         ' The same precedence applies here. The 'blocked' filter only narrows the hall_chk = 0
         ' branch, so rows with hall_stat = 1 are listed whatever their status.
         Dim adapterY As New SqlDataAdapter(("select * from hall_tbl  where hall_stat = 1 or hall_chk = 0 and status ='request' and status <> 'blocked'  "), connsqlserver)
@@ -349,10 +349,10 @@ Public Class timer_form
         If datatable.Rows.Count <> 0 Then
             fr3 = datatable.Rows(0)("froo3_nam")
         Else
-            Dim myname = MsgBox("الجهاز غير مسجل", MsgBoxStyle.YesNo)
+            Dim answer = MsgBox("الجهاز غير مسجل", MsgBoxStyle.YesNo)
             ' The process ends here whatever answer is given.
             Diagnostics.Process.GetCurrentProcess().Kill()
-            If myname = MsgBoxResult.Yes Then
+            If answer = MsgBoxResult.Yes Then
                 Diagnostics.Process.GetCurrentProcess().Kill()
             End If
 
@@ -413,7 +413,7 @@ Public Class timer_form
         End If
         Dim builderX As SqlCommandBuilder = New SqlCommandBuilder(datAdapterX)
         datAdapterX.Update(datatableX)
-        ' Clearing the list makes the next tick rebuild it from the database, because tim_tim adds
+        ' Clearing the list makes the next tick rebuild it from the database, because list_requests adds
         ' the panels that are missing.
         FlowLayoutPanel1.Controls.Clear()
 
@@ -448,7 +448,7 @@ Public Class timer_form
         froo3()
         Timer1.Enabled = True
     End Sub
-    Private Sub hids()
+    Private Sub collapse_expand()
         If FlowLayoutPanel1.Visible = True Then
             ' Collapsed, the form is just the 150-wide button at the right edge of the primary
             ' screen.
@@ -459,7 +459,7 @@ Public Class timer_form
             closbtn.Visible = False
 
         Else
-            ' The list is cleared before it becomes visible. VisibleChanged then calls tim_tim,
+            ' The list is cleared before it becomes visible. VisibleChanged then calls list_requests,
             ' which rebuilds every panel.
             FlowLayoutPanel1.Controls.Clear()
             Me.Width = 386
@@ -500,12 +500,12 @@ Public Class timer_form
     End Sub
 
     Private Sub btn001_DoubleClick(sender As Object, e As EventArgs) Handles btn001.DoubleClick
-        hids()
+        collapse_expand()
     End Sub
 
     Private Sub FlowLayoutPanel1_VisibleChanged(sender As Object, e As EventArgs) Handles FlowLayoutPanel1.VisibleChanged
         If FlowLayoutPanel1.Visible Then
-            tim_tim()
+            list_requests()
         End If
     End Sub
 
