@@ -1,6 +1,7 @@
-' One test a job of shared/JOBS.md, through the program's own classes as the program joins them, then the rules
-' and error paths that the jobs rest on. Jobs 1-3 begin at the program's start, in a child process, since they end
-' it; jobs 4-11 begin just behind the licence check (Harness.Behind). Process.Kill ends a process with code 137.
+' One test for each of the program's jobs, through the program's own classes as the program joins them, then the
+' rules and error paths that the jobs rest on. The network, licence and activation checks begin at the program's
+' start, in a child process, since they end it; the rest begin just behind the licence check (Harness.Behind).
+' Process.Kill ends a process with code 137.
 Public Class JobTests
     Implements IClassFixture(Of StandIn)
 
@@ -14,7 +15,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Job1_NetworkCheck_HostNotAnsweringEndsTheProgram()
+    Public Sub NetworkCheck_HostNotAnsweringEndsTheProgram()
         ' The setting pings this machine: here from a network namespace whose loopback ignores pings.
         Dim run = Ended(Start("unshare", "-n", "sh", "-c", "ip link set lo up; echo 1 > /proc/sys/net/ipv4/icmp_echo_ignore_all; exec mono turbonotification.Tests.exe start"))
         Assert.StartsWith("DIALOG:internet ERROR CODE 135", run.Output)
@@ -22,7 +23,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Job2_LicenceCheck_UnknownDeviceOpensTheActivationForm()
+    Public Sub LicenceCheck_UnknownDeviceOpensTheActivationForm()
         Dim run = Child("start")
         Assert.StartsWith("DIALOG: ERROR CODE 135", run.Output)
         Assert.Contains("FORM activ", run.Output)
@@ -30,7 +31,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Job2_LicenceCheck_EndedSubscriptionOrCatalogFailureEndsTheProgram()
+    Public Sub LicenceCheck_EndedSubscriptionOrCatalogFailureEndsTheProgram()
         Sql("turboact", "insert into tbl (mob, px2, km) values (@p0, @p1, @p2)", "cairo", Serial, 0)
         Dim ended = Child("start")
         Assert.StartsWith("DIALOG: لقد انتهت مده استخدام البرنامج", ended.Output)
@@ -46,7 +47,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Job3_ActivationRequest_FilesTheRequestAndEnds()
+    Public Sub ActivationRequest_FilesTheRequestAndEnds()
         Dim run = Child("start", "Cafe Nile", "01012345678", "12 Tahrir St", "cafe")
         Dim row = Sql("turboact", "select * from tbl").Rows.Cast(Of DataRow).Single()
         Assert.Equal({"Cafe Nile", "01012345678", "12 Tahrir St", "cafe", Serial}, {row("cstmr"), row("mob"), row("title"), row("nshat"), row("px2")})
@@ -55,7 +56,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Job3_ActivationRequest_RefusesIncompleteDataAndARegisteredPhone()
+    Public Sub ActivationRequest_RefusesIncompleteDataAndARegisteredPhone()
         Assert.Contains("DIALOG:برجاء اكمال البيانات", Child("start", "Cafe Nile", "0101234567", "12 Tahrir St", "cafe").Output)
         Sql("turboact", "insert into tbl (cstmr, mob, px2) values (@p0, @p1, @p2)", "Cafe Delta", "01099999999", "1A2B")
         Dim repeated = Child("start", "Cafe Nile", "01099999999", "12 Tahrir St", "cafe")
@@ -64,7 +65,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Job4_DeviceGroup_KnownDeviceTakesItsGroup_UnknownEnds()
+    Public Sub DeviceGroup_KnownDeviceTakesItsGroup_UnknownEnds()
         Using form = Behind()
             Assert.Equal("g1", Field(form, "fr3"))
         End Using
@@ -75,7 +76,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Job5_WaitingIndicator_RedAndOnTopOnlyWhileARequestWaits()
+    Public Sub WaitingIndicator_RedAndOnTopOnlyWhileARequestWaits()
         Using form = Behind()
             Tick(form)
             Assert.Equal(Color.FromArgb(33, 42, 57), form.btn001.FillColor)
@@ -88,7 +89,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Job6_RequestList_OnePanelPerWaitingRequest_CustomersLookedUp_NotesRefreshed()
+    Public Sub RequestList_OnePanelPerWaitingRequest_CustomersLookedUp_NotesRefreshed()
         Sql(Branch, "insert into cstmr_tbl (cstmr_nam, cstmr_mob) values (@p0, @p1), (@p2, @p3)", "Mona", "01022222222", "Omar", "01055555555")
         Dim named = Request("11", "hall", "Ali", "01011111111")
         Dim known = Request("12", "takeaway", "", "01022222222")
@@ -120,7 +121,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Job7_RegisterCustomer_FromTheAddLabel()
+    Public Sub RegisterCustomer_FromTheAddLabel()
         Dim id = Request("13", "delivery", "", "01033333333")
         Using form = Behind()
             Dim label = Find(form, "cstmr" & id)
@@ -144,7 +145,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Job7_RegisterCustomer_RegistersNoShortNameAndNoDuplicate()
+    Public Sub RegisterCustomer_RegistersNoShortNameAndNoDuplicate()
         Sql(Branch, "insert into cstmr_tbl (cstmr_nam, cstmr_mob) values (@p0, @p1)", "Hany", "01044444444")
         Dim id = Request("13", "delivery", "", "01033333333")
         Using form = Behind()
@@ -161,7 +162,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Job8_ConfirmRequest_NumbersFromTheGroupCounter_OrClearsTheFlag()
+    Public Sub ConfirmRequest_NumbersFromTheGroupCounter_OrClearsTheFlag()
         Dim waiting = Request("11", "hall", "Ali", "01011111111")
         Dim flagged = Request("14", "hall", "Omar", "01055555555", flagged:=True, number:=3, status:="confirmed")
         Dim gone = Request("12", "takeaway", "Mona", "01022222222")
@@ -186,7 +187,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Job9_DeleteRequest()
+    Public Sub DeleteRequest()
         Dim gone = Request("11", "hall", "Ali", "01011111111")
         Dim kept = Request("12", "takeaway", "Mona", "01022222222")
         Using form = Behind()
@@ -197,7 +198,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Job10_CollapseExpandAndDrag()
+    Public Sub CollapseExpandAndDrag()
         Using form = Behind()
             Run(form, "btn001_DoubleClick", form.btn001, EventArgs.Empty)
             Dim screen = Windows.Forms.Screen.PrimaryScreen
@@ -217,7 +218,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Job11_ClosingIsCancelled_CloseButtonDisposes_CtrlTEnds()
+    Public Sub ClosingIsCancelled_CloseButtonDisposes_CtrlTEnds()
         Dim form = Behind()
         form.Close()
         Assert.True(form.Visible)
