@@ -113,7 +113,7 @@ Public Class timer_form
             Dim LabelCstmr As New Label()
             Dim LabelMob As New Label()
 
-            Dim TextBoxNo As New Guna.UI2.WinForms.Guna2TextBox
+            Dim TextBoxNotes As New Guna.UI2.WinForms.Guna2TextBox
 
             ' Control names carry hall_id after a fixed prefix. The click handlers strip "cstmr"
             ' or "btn" to get the id back, so these prefixes must stay in step with those
@@ -144,10 +144,10 @@ Public Class timer_form
             LabelCstmr.Text = rowy.Item("hall_cstmr")
             LabelMob.Text = rowy.Item("hall_cstmr_mob")
 
-            TextBoxNo.Text = rowy.Item("hall_notes")
-            TextBoxNo.Name = "notes" & rowy.Item("hall_id")
-            Dim BTN_ADD As New Guna.UI2.WinForms.Guna2Button()
-            BTN_ADD.Font = New System.Drawing.Font("Microsoft Sans Serif", 12, FontStyle.Bold)
+            TextBoxNotes.Text = rowy.Item("hall_notes")
+            TextBoxNotes.Name = "notes" & rowy.Item("hall_id")
+            Dim BTN_CONFIRM As New Guna.UI2.WinForms.Guna2Button()
+            BTN_CONFIRM.Font = New System.Drawing.Font("Microsoft Sans Serif", 12, FontStyle.Bold)
             Dim BTN_X As New Guna.UI2.WinForms.Guna2Button
             BTN_X.Font = New System.Drawing.Font("Microsoft Sans Serif", 12, FontStyle.Bold)
 
@@ -182,7 +182,7 @@ Public Class timer_form
                 End If
             End If
 
-            With TextBoxNo
+            With TextBoxNotes
                 .Margin = New System.Windows.Forms.Padding(4, 5, 4, 5)
                 .AutoSize = True
                 .Dock = System.Windows.Forms.DockStyle.Bottom
@@ -194,7 +194,7 @@ Public Class timer_form
             Panel.Height = 47
             Panel.Dock = System.Windows.Forms.DockStyle.Bottom
 
-            With BTN_ADD
+            With BTN_CONFIRM
                 .Name = "btn" & rowy.Item("hall_id")
                 .Text = "CONFIRM"
                 .AutoRoundedCorners = True
@@ -217,14 +217,14 @@ Public Class timer_form
 
             LabelMob.AutoSize = True
 
-            Panel.Controls.Add(BTN_ADD)
+            Panel.Controls.Add(BTN_CONFIRM)
             Panel.Controls.Add(BTN_X)
             Panel_No.Controls.Add(LabelNo)
             Panel_No.Controls.Add(LabelTyp)
 
             Panel_No.Controls.Add(LabelCstmr)
             Panel_No.Controls.Add(LabelMob)
-            Panel_No.Controls.Add(TextBoxNo)
+            Panel_No.Controls.Add(TextBoxNotes)
             Panel_No.Controls.Add(Panel)
             Panel_No.Controls.Add(PictureBox)
             Panel_No.Width = (Me.Width - 15)
@@ -238,13 +238,13 @@ Public Class timer_form
             If FlowLayoutPanel1.Controls.Find(Panel_No.Name, True).Length = 0 Then
                 FlowLayoutPanel1.Controls.Add(Panel_No)
             Else
-                TextBoxNo = FlowLayoutPanel1.Controls.Find(TextBoxNo.Name, True)(0)
+                TextBoxNotes = FlowLayoutPanel1.Controls.Find(TextBoxNotes.Name, True)(0)
 
-                If rowy.Item("hall_notes") <> TextBoxNo.Text Then
-                    TextBoxNo.Text = rowy.Item("hall_notes")
+                If rowy.Item("hall_notes") <> TextBoxNotes.Text Then
+                    TextBoxNotes.Text = rowy.Item("hall_notes")
                 End If
             End If
-            AddHandler BTN_ADD.Click, AddressOf Me.onbutton_click_confirm
+            AddHandler BTN_CONFIRM.Click, AddressOf Me.onbutton_click_confirm
             AddHandler BTN_X.Click, AddressOf Me.onbutton_click_x
 
         Next
